@@ -1,0 +1,146 @@
+Imports System.Reflection
+Imports Program = Graphique_Paint_X.My.MyProject
+
+''' <summary>
+''' Drives the overlay through the program's own forms: the events are raised through the
+''' controls' protected On... methods, as Windows Forms raises them for real input.
+''' </summary>
+Public Class ScreenshotTests
+    Implements IDisposable
+
+    Private Shared Sub Raise(ByVal target As Control, ByVal name As String, ByVal e As EventArgs)
+        target.GetType().GetMethod("On" & name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, New Object() {e})
+    End Sub
+
+    Private Shared Function Mouse(ByVal x As Integer, ByVal y As Integer) As MouseEventArgs
+        Return New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)
+    End Function
+
+    ''' <summary>Lets the window manager answer, for five seconds at most.</summary>
+    Private Shared Sub Settle(ByVal done As Func(Of Boolean))
+        Dim deadline As Date = Now.AddSeconds(5)
+        While Not done() AndAlso Now < deadline
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
+    Private Shared Function OpenOverlay() As screenshot
+        Program.Forms.Form1.Show()
+        Program.Forms.Form1.Button1.PerformClick()
+        Settle(Function() Program.Forms.Form1.WindowState = FormWindowState.Minimized)
+        Return Program.Forms.screenshot
+    End Function
+
+    Private Shared Sub Drag(ByVal overlay As screenshot, ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer)
+        Raise(overlay, "MouseDown", Mouse(x1, y1))
+        Raise(overlay, "MouseMove", Mouse(x2, y2))
+        Raise(overlay, "MouseUp", Mouse(x2, y2))
+    End Sub
+
+    ''' <summary>The selection as the handles show it after Paint: Button1 top-left, Button4 bottom-right.</summary>
+    Private Shared Function Shown(ByVal overlay As screenshot) As Rectangle
+        Using bmp As New Bitmap(1, 1), g As Graphics = Graphics.FromImage(bmp)
+            Raise(overlay, "Paint", New PaintEventArgs(g, overlay.ClientRectangle))
+        End Using
+        Dim tl As Point = overlay.Button1.Location, br As Point = overlay.Button4.Location
+        Return New Rectangle(tl.X + 3, tl.Y + 3, br.X - tl.X, br.Y - tl.Y)
+    End Function
+
+    ''' <summary>
+    ''' The capture is in Form1, Form1 is back and the overlay closed. Mono here reads a maximized
+    ''' window back as Normal, so Maximized is seen as shown: not minimized and as wide as the screen.
+    ''' </summary>
+    Private Shared Sub AssertCaptured(ByVal overlay As screenshot, ByVal size As Size)
+        Dim main As Form1 = Program.Forms.Form1
+        Assert.Equal(size, main.PictureBox1.Image.Size)
+        Assert.True(overlay.IsDisposed)
+        Dim width As Integer = Screen.FromControl(main).WorkingArea.Width
+        Settle(Function() main.WindowState = FormWindowState.Normal AndAlso main.ClientSize.Width >= width)
+        Assert.Equal(FormWindowState.Normal, main.WindowState)
+        Assert.True(main.ClientSize.Width >= width)
+    End Sub
+
+    Private Shared Sub AssertUntouched(ByVal overlay As screenshot)
+        Assert.Null(Program.Forms.Form1.PictureBox1.Image)
+        Assert.False(overlay.IsDisposed)
+        Assert.Equal(FormWindowState.Minimized, Program.Forms.Form1.WindowState)
+    End Sub
+
+    Private Shared Function Desktop() As Size
+        Dim all As Rectangle = Screen.AllScreens(0).Bounds
+        For Each s As Screen In Screen.AllScreens
+            all = Rectangle.Union(all, s.Bounds)
+        Next
+        Return all.Size
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+            f.Dispose()
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ButtonMinimizesForm1AndOpensOverlay()
+        Dim overlay = OpenOverlay()
+        Assert.Equal(FormWindowState.Minimized, Program.Forms.Form1.WindowState)
+        Assert.True(overlay.Visible)
+        Assert.Equal("PRESS F6 = SELECTION / / F11 = FULL", overlay.Text)
+    End Sub
+
+    <Fact>
+    Public Sub DragSelectsInAnyDirectionAndPlacesHandles()
+        Dim overlay = OpenOverlay()
+        Drag(overlay, 10, 10, 50, 50)
+        Drag(overlay, 300, 250, 100, 150)
+        Assert.Equal(New Rectangle(100, 150, 200, 100), Shown(overlay))
+        Dim centres As New Dictionary(Of Button, Point) From {
+            {overlay.Button1, New Point(100, 150)}, {overlay.Button2, New Point(300, 150)},
+            {overlay.Button3, New Point(100, 250)}, {overlay.Button4, New Point(300, 250)},
+            {overlay.Button5, New Point(200, 150)}, {overlay.Button6, New Point(100, 200)},
+            {overlay.Button7, New Point(300, 200)}, {overlay.Button8, New Point(200, 250)}}
+        For Each handle In centres
+            Assert.True(handle.Key.Visible)
+            Assert.Equal(handle.Value, handle.Key.Location + New Size(3, 3))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub F6CopiesTheSelectionOnly()
+        Dim overlay = OpenOverlay()
+        Raise(overlay, "KeyDown", New KeyEventArgs(Keys.F6))
+        AssertUntouched(overlay)
+
+        Drag(overlay, 10, 20, 110, 80)
+        Raise(overlay, "KeyDown", New KeyEventArgs(Keys.F6))
+        AssertCaptured(overlay, New Size(100, 60))
+    End Sub
+
+    <Fact>
+    Public Sub F11CopiesTheDesktopOnlyWithNothingSelected()
+        Dim overlay = OpenOverlay()
+        Drag(overlay, 10, 20, 110, 80)
+        Raise(overlay, "KeyDown", New KeyEventArgs(Keys.F11))
+        AssertUntouched(overlay)
+        overlay.Dispose()
+
+        overlay = OpenOverlay()
+        Raise(overlay, "KeyDown", New KeyEventArgs(Keys.F11))
+        AssertCaptured(overlay, Desktop())
+    End Sub
+
+    <Fact>
+    Public Sub KeysWorkWhileAHandleHasFocus()
+        Dim overlay = OpenOverlay()
+        Drag(overlay, 10, 20, 110, 80)
+        Raise(overlay.Button7, "KeyDown", New KeyEventArgs(Keys.F6))
+        AssertCaptured(overlay, New Size(100, 60))
+
+        Program.Forms.Form1.PictureBox1.Image = Nothing
+        overlay = OpenOverlay()
+        Raise(overlay.Button2, "KeyDown", New KeyEventArgs(Keys.F11))
+        AssertCaptured(overlay, Desktop())
+    End Sub
+
+End Class
