@@ -45,9 +45,7 @@ Public Class screenshot
     End Sub
 
     Private Sub screenshot_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseClick
-        ' The & operator joins strings, so the style is 324: YesNo (4) + Information (64) +
-        ' DefaultButton2 (256), which makes No the default button.
-        If (MsgBox("Close?", 32 & 4, "Screenshot") = MsgBoxResult.Yes) Then
+        If (MsgBox("Close?", 32 + 4, "Screenshot") = MsgBoxResult.Yes) Then
             Me.Close()
         End If
     End Sub
@@ -214,7 +212,8 @@ Public Class screenshot
 
         If boolea Then
 
-            ' Only the top edge moves here; the width is unchanged.
+            ' The top edge follows the vertical delta and the right edge the horizontal one.
+            selection.Width = selection.Width + (e.X - startx)
             selection.Y = selection.Y + (e.Y - starty)
             selection.Height = selection.Height - (e.Y - starty)
             Invalidate()

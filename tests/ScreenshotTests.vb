@@ -143,4 +143,54 @@ Public Class ScreenshotTests
         AssertCaptured(overlay, Desktop())
     End Sub
 
+    <Fact>
+    Public Sub HandlesMoveTheirEdges()
+        ' Each handle is dragged 10 right and 5 up from the selection Left 100, Top 150,
+        ' Right 300, Bottom 250: a corner moves its two edges, a middle handle its one edge.
+        Dim overlay = OpenOverlay()
+        Dim expected As New Dictionary(Of Button, Rectangle) From {
+            {overlay.Button1, Rectangle.FromLTRB(110, 145, 300, 250)}, {overlay.Button2, Rectangle.FromLTRB(100, 145, 310, 250)},
+            {overlay.Button3, Rectangle.FromLTRB(110, 150, 300, 245)}, {overlay.Button4, Rectangle.FromLTRB(100, 150, 310, 245)},
+            {overlay.Button5, Rectangle.FromLTRB(100, 145, 300, 250)}, {overlay.Button6, Rectangle.FromLTRB(110, 150, 300, 250)},
+            {overlay.Button7, Rectangle.FromLTRB(100, 150, 310, 250)}, {overlay.Button8, Rectangle.FromLTRB(100, 150, 300, 245)}}
+        For Each handle In expected
+            Drag(overlay, 100, 150, 300, 250)
+            Shown(overlay)
+            ' Button4, Button7 and Button8 follow the cursor itself, the others the event's offset.
+            Cursor.Position = overlay.PointToScreen(handle.Key.Location + New Size(13, -2))
+            Raise(handle.Key, "MouseDown", Mouse(3, 3))
+            Raise(handle.Key, "MouseMove", Mouse(13, -2))
+            Raise(handle.Key, "MouseUp", Mouse(13, -2))
+            Assert.Equal(handle.Value, Shown(overlay))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ClickAsksCloseYesClosesNoKeeps()
+        Dim overlay = OpenOverlay()
+        Drag(overlay, 10, 20, 110, 80)
+        For Each answer In {"No", "Yes"}
+            ' The box is modal: a timer answers it once it is open.
+            Dim asked As Form = Nothing, firstFocus As String = Nothing
+            Dim timer As New Timer() With {.Interval = 50}
+            AddHandler timer.Tick, Sub()
+                                       asked = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Text = "Screenshot")
+                                       If asked Is Nothing Then Return
+                                       timer.Stop()
+                                       firstFocus = asked.ActiveControl.Text
+                                       asked.Controls.OfType(Of Button).First(Function(b) b.Text = answer).PerformClick()
+                                   End Sub
+            timer.Start()
+            Raise(overlay, "MouseClick", Mouse(50, 50))
+            Assert.NotNull(asked)
+            ' Question (32) with YesNo (4) opens on Yes; the style 324 opened on No.
+            Assert.Equal("Yes", firstFocus)
+            If answer = "No" Then
+                Assert.False(overlay.IsDisposed)
+                Assert.Equal(New Rectangle(10, 20, 100, 60), Shown(overlay))
+            End If
+        Next
+        Assert.True(overlay.IsDisposed)
+    End Sub
+
 End Class
