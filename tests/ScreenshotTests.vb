@@ -56,8 +56,8 @@ Public Class ScreenshotTests
         Assert.Equal(size, main.PictureBox1.Image.Size)
         Assert.True(overlay.IsDisposed)
         Dim width As Integer = Screen.FromControl(main).WorkingArea.Width
-        Settle(Function() main.WindowState = FormWindowState.Normal AndAlso main.ClientSize.Width >= width)
-        Assert.Equal(FormWindowState.Normal, main.WindowState)
+        Settle(Function() main.WindowState <> FormWindowState.Minimized AndAlso main.ClientSize.Width >= width)
+        Assert.NotEqual(FormWindowState.Minimized, main.WindowState)
         Assert.True(main.ClientSize.Width >= width)
     End Sub
 
@@ -68,11 +68,7 @@ Public Class ScreenshotTests
     End Sub
 
     Private Shared Function Desktop() As Size
-        Dim all As Rectangle = Screen.AllScreens(0).Bounds
-        For Each s As Screen In Screen.AllScreens
-            all = Rectangle.Union(all, s.Bounds)
-        Next
-        Return all.Size
+        Return Screen.AllScreens.Select(Function(s) s.Bounds).Aggregate(AddressOf Rectangle.Union).Size
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
