@@ -32,10 +32,10 @@ Public Class ScreenshotTests
         Return Program.Forms.screenshot
     End Function
 
-    Private Shared Sub Drag(ByVal overlay As screenshot, ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer)
-        Raise(overlay, "MouseDown", Mouse(x1, y1))
-        Raise(overlay, "MouseMove", Mouse(x2, y2))
-        Raise(overlay, "MouseUp", Mouse(x2, y2))
+    Private Shared Sub Drag(ByVal target As Control, ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer)
+        Raise(target, "MouseDown", Mouse(x1, y1))
+        Raise(target, "MouseMove", Mouse(x2, y2))
+        Raise(target, "MouseUp", Mouse(x2, y2))
     End Sub
 
     ''' <summary>The selection as the handles show it after Paint: Button1 top-left, Button4 bottom-right.</summary>
@@ -154,9 +154,7 @@ Public Class ScreenshotTests
             Shown(overlay)
             ' Button4, Button7 and Button8 follow the cursor itself, the others the event's offset.
             Cursor.Position = overlay.PointToScreen(handle.Key.Location + New Size(13, -2))
-            Raise(handle.Key, "MouseDown", Mouse(3, 3))
-            Raise(handle.Key, "MouseMove", Mouse(13, -2))
-            Raise(handle.Key, "MouseUp", Mouse(13, -2))
+            Drag(handle.Key, 3, 3, 13, -2)
             Assert.Equal(handle.Value, Shown(overlay))
         Next
     End Sub
