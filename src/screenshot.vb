@@ -45,7 +45,8 @@ Public Class screenshot
     End Sub
 
     Private Sub screenshot_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseClick
-        If (MsgBox("Close?", 32 + 4, "Screenshot") = MsgBoxResult.Yes) Then
+        ' A drag ends in a click too; only a click where the button went down asks.
+        If e.Location = debut AndAlso (MsgBox("Close?", 32 + 4, "Screenshot") = MsgBoxResult.Yes) Then
             Me.Close()
         End If
     End Sub
@@ -106,11 +107,12 @@ Public Class screenshot
             Button8.Location = New Point(bottomMiddle.X, bottomMiddle.Y)
 
             If selection.Width > 0 And selection.Height > 0 Then
-                Dim pen As New Pen(Color.FromArgb(255, 51, 153, 255), 1)
-                pen.DashStyle = Drawing2D.DashStyle.Dash
-                e.Graphics.DrawRectangle(pen, selection.X, selection.Y, selection.Width, selection.Height)
-                ' Fill alpha 100 is applied on top of the form's 0.3 opacity.
-                e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(100, 51, 153, 255)), selection)
+                Using pen As New Pen(Color.FromArgb(255, 51, 153, 255), 1), brush As New SolidBrush(Color.FromArgb(100, 51, 153, 255))
+                    pen.DashStyle = Drawing2D.DashStyle.Dash
+                    e.Graphics.DrawRectangle(pen, selection.X, selection.Y, selection.Width, selection.Height)
+                    ' Fill alpha 100 is applied on top of the form's 0.3 opacity.
+                    e.Graphics.FillRectangle(brush, selection)
+                End Using
             End If
 
         End If

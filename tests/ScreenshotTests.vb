@@ -160,7 +160,7 @@ Public Class ScreenshotTests
     End Sub
 
     <Fact>
-    Public Sub ClickAsksCloseYesClosesNoKeeps()
+    Public Sub ClickAsksCloseYesClosesNoKeepsDragDoesNotAsk()
         Dim overlay = OpenOverlay()
         Drag(overlay, 10, 20, 110, 80)
         For Each answer In {"No", "Yes"}
@@ -175,7 +175,14 @@ Public Class ScreenshotTests
                                        asked.Controls.OfType(Of Button).First(Function(b) b.Text = answer).PerformClick()
                                    End Sub
             timer.Start()
-            Raise(overlay, "MouseClick", Mouse(50, 50))
+            If answer = "No" Then
+                ' The click that ends a drag asks nothing.
+                Raise(overlay, "MouseClick", Mouse(110, 80))
+                Assert.Null(asked)
+            End If
+            For Each name In {"MouseDown", "MouseUp", "MouseClick"}
+                Raise(overlay, name, Mouse(50, 50))
+            Next
             Assert.NotNull(asked)
             ' Question (32) with YesNo (4) opens on Yes; the style 324 opened on No.
             Assert.Equal("Yes", firstFocus)
