@@ -5,7 +5,7 @@ Public Class screenshot
     ''' True while a mouse button is held on the form or a handle; the move handlers change
     ''' selection only then.
     ''' </summary>
-    Private boolea As Boolean
+    Private mouseHeld As Boolean
     Private selection As Rectangle
     Private debut As Point
     Private startx As Integer
@@ -52,20 +52,20 @@ Public Class screenshot
     End Sub
 
     Private Sub screenshot_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
-        boolea = True
+        mouseHeld = True
         ' The first move after this replaces any earlier selection.
         debut = e.Location
     End Sub
 
     Private Sub screenshot_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
-        If boolea Then
+        If mouseHeld Then
             selection = RectangleFromPoints(debut, e.Location)
             Invalidate()
         End If
     End Sub
 
     Private Sub screenshot_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
-        boolea = False
+        mouseHeld = False
     End Sub
 
     Private Sub screenshot_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
@@ -165,7 +165,7 @@ Public Class screenshot
     ''' </summary>
     Private Sub Button1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Button1.MouseDown, Button2.MouseDown, Button3.MouseDown, Button4.MouseDown, Button6.MouseDown, Button5.MouseDown, Button7.MouseDown, Button8.MouseDown
 
-        boolea = True
+        mouseHeld = True
         startx = e.Location.X
         starty = e.Location.Y
 
@@ -173,13 +173,13 @@ Public Class screenshot
 
     Private Sub Button1_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Button1.MouseUp, Button2.MouseUp, Button3.MouseUp, Button4.MouseUp, Button6.MouseUp, Button5.MouseUp, Button7.MouseUp, Button8.MouseUp
 
-        boolea = False
+        mouseHeld = False
 
     End Sub
 
     Private Sub Button1_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Button1.MouseMove
 
-        If boolea Then
+        If mouseHeld Then
 
             ' Shifting X by the delta and shrinking Width by the same delta keeps the right edge
             ' fixed. X=100, Width=200 and delta 10 give X=110, Width=190, with Right still 300.
@@ -197,7 +197,7 @@ Public Class screenshot
 
     Private Sub Button7_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Button7.MouseMove
 
-        If boolea Then
+        If mouseHeld Then
 
             ' The cursor is converted to client coordinates because e is relative to the button.
             ' Abs keeps the width positive when the cursor crosses Left, but the rectangle still
@@ -212,7 +212,7 @@ Public Class screenshot
 
     Private Sub Button2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Button2.MouseMove
 
-        If boolea Then
+        If mouseHeld Then
 
             ' The top edge follows the vertical delta and the right edge the horizontal one.
             selection.Width = selection.Width + (e.X - startx)
@@ -226,7 +226,7 @@ Public Class screenshot
 
     Private Sub Button3_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Button3.MouseMove
 
-        If boolea Then
+        If mouseHeld Then
 
             ' The left edge moves with the right edge fixed, and the bottom follows the vertical
             ' delta.
@@ -241,7 +241,7 @@ Public Class screenshot
 
     Private Sub Button4_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Button4.MouseMove
 
-        If boolea Then
+        If mouseHeld Then
 
             Dim lPos As Point = Me.PointToClient(Cursor.Position)
             selection.Width = Math.Abs((lPos.X - selection.Left))
@@ -254,7 +254,7 @@ Public Class screenshot
 
     Private Sub Button5_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Button5.MouseMove
 
-        If boolea Then
+        If mouseHeld Then
 
             selection.Y = selection.Y + (e.Y - starty)
             selection.Height = selection.Height - (e.Y - starty)
@@ -266,7 +266,7 @@ Public Class screenshot
 
     Private Sub Button6_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Button6.MouseMove
 
-        If boolea Then
+        If mouseHeld Then
 
             selection.X = selection.X + (e.X - startx)
             selection.Width = selection.Width - (e.X - startx)
@@ -278,7 +278,7 @@ Public Class screenshot
 
     Private Sub Button8_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Button8.MouseMove
 
-        If boolea Then
+        If mouseHeld Then
 
             Dim lPos As Point = Me.PointToClient(Cursor.Position)
             selection.Height = Math.Abs(selection.Top - lPos.Y)
