@@ -83,18 +83,18 @@ Public Class screenshot
             Button7.Show()
             Button8.Show()
 
-            ' val is half the 6-pixel handle size, so each handle centres on its point. X=100 and
-            ' Width=200 put the top middle handle at 100+100-3 = 197. CInt rounds halves to even.
-            Dim val As Integer = 3
-            Dim topLeft As New Point(selection.X - val, selection.Y - val)
-            Dim topRight As New Point(selection.Right - val, selection.Y - val)
-            Dim bottomLeft As New Point(selection.Left - val, selection.Bottom - val)
-            Dim bottomRight As New Point(selection.Right - val, selection.Bottom - val)
+            ' Each 6-pixel handle centres on its point. X=100 and Width=200 put the top middle
+            ' handle at 100+100-3 = 197. CInt rounds halves to even.
+            Dim halfHandleSize As Integer = 3
+            Dim topLeft As New Point(selection.X - halfHandleSize, selection.Y - halfHandleSize)
+            Dim topRight As New Point(selection.Right - halfHandleSize, selection.Y - halfHandleSize)
+            Dim bottomLeft As New Point(selection.Left - halfHandleSize, selection.Bottom - halfHandleSize)
+            Dim bottomRight As New Point(selection.Right - halfHandleSize, selection.Bottom - halfHandleSize)
 
-            Dim topMiddle As New Point(CInt((selection.X + ((selection.Right - selection.X) / 2)) - val), selection.Y - val)
-            Dim middleLeft As New Point(selection.X - val, CInt((selection.Y + ((selection.Bottom - selection.Y) / 2)) - val))
-            Dim middleRight As New Point(selection.Right - val, CInt((selection.Y + ((selection.Bottom - selection.Y) / 2)) - val))
-            Dim bottomMiddle As New Point(CInt((selection.X + ((selection.Right - selection.X) / 2)) - val), selection.Bottom - val)
+            Dim topMiddle As New Point(CInt((selection.X + ((selection.Right - selection.X) / 2)) - halfHandleSize), selection.Y - halfHandleSize)
+            Dim middleLeft As New Point(selection.X - halfHandleSize, CInt((selection.Y + ((selection.Bottom - selection.Y) / 2)) - halfHandleSize))
+            Dim middleRight As New Point(selection.Right - halfHandleSize, CInt((selection.Y + ((selection.Bottom - selection.Y) / 2)) - halfHandleSize))
+            Dim bottomMiddle As New Point(CInt((selection.X + ((selection.Right - selection.X) / 2)) - halfHandleSize), selection.Bottom - halfHandleSize)
 
             Button1.Location = New Point(topLeft.X, topLeft.Y)
             Button2.Location = New Point(topRight.X, topRight.Y)
