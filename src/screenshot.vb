@@ -130,7 +130,7 @@ Public Class screenshot
     ''' A visible handle can hold keyboard focus, so F6 and F11 are handled here too; keep this in
     ''' step with screenshot_KeyDown.
     ''' </summary>
-    Private Sub Button1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Button1.KeyDown, Button2.KeyDown, Button3.KeyDown, Button4.KeyDown, Button6.KeyDown, Button5.KeyDown, Button7.KeyDown, Button8.KeyDown
+    Private Sub SelectionHandle_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Button1.KeyDown, Button2.KeyDown, Button3.KeyDown, Button4.KeyDown, Button6.KeyDown, Button5.KeyDown, Button7.KeyDown, Button8.KeyDown
         If e.KeyCode = Keys.F6 And selection.Width > 1 And selection.Height > 1 Then
 
             Me.Opacity = 0
@@ -163,7 +163,7 @@ Public Class screenshot
     ''' - startx is the drag offset from the handle, and the move handlers rely on Paint moving the
     ''' handle to the new edge before the next move.
     ''' </summary>
-    Private Sub Button1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Button1.MouseDown, Button2.MouseDown, Button3.MouseDown, Button4.MouseDown, Button6.MouseDown, Button5.MouseDown, Button7.MouseDown, Button8.MouseDown
+    Private Sub SelectionHandle_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Button1.MouseDown, Button2.MouseDown, Button3.MouseDown, Button4.MouseDown, Button6.MouseDown, Button5.MouseDown, Button7.MouseDown, Button8.MouseDown
 
         mouseHeld = True
         startx = e.Location.X
@@ -171,7 +171,7 @@ Public Class screenshot
 
     End Sub
 
-    Private Sub Button1_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Button1.MouseUp, Button2.MouseUp, Button3.MouseUp, Button4.MouseUp, Button6.MouseUp, Button5.MouseUp, Button7.MouseUp, Button8.MouseUp
+    Private Sub SelectionHandle_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Button1.MouseUp, Button2.MouseUp, Button3.MouseUp, Button4.MouseUp, Button6.MouseUp, Button5.MouseUp, Button7.MouseUp, Button8.MouseUp
 
         mouseHeld = False
 
