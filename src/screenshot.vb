@@ -46,7 +46,7 @@ Public Class screenshot
 
     Private Sub screenshot_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseClick
         ' A drag ends in a click too; only a click where the button went down asks.
-        If e.Location = debut AndAlso (MsgBox("Close?", 32 + 4, "Screenshot") = MsgBoxResult.Yes) Then
+        If e.Location = debut AndAlso (MsgBox("Close?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo, "Screenshot") = MsgBoxResult.Yes) Then
             Me.Close()
         End If
     End Sub
