@@ -96,15 +96,15 @@ Public Class screenshot
             Dim middleRight As New Point(selection.Right - halfHandleSize, CInt((selection.Y + ((selection.Bottom - selection.Y) / 2)) - halfHandleSize))
             Dim bottomMiddle As New Point(CInt((selection.X + ((selection.Right - selection.X) / 2)) - halfHandleSize), selection.Bottom - halfHandleSize)
 
-            Button1.Location = New Point(topLeft.X, topLeft.Y)
-            Button2.Location = New Point(topRight.X, topRight.Y)
-            Button3.Location = New Point(bottomLeft.X, bottomLeft.Y)
-            Button4.Location = New Point(bottomRight.X, bottomRight.Y)
+            Button1.Location = topLeft
+            Button2.Location = topRight
+            Button3.Location = bottomLeft
+            Button4.Location = bottomRight
 
-            Button5.Location = New Point(topMiddle.X, topMiddle.Y)
-            Button6.Location = New Point(middleLeft.X, middleLeft.Y)
-            Button7.Location = New Point(middleRight.X, middleRight.Y)
-            Button8.Location = New Point(bottomMiddle.X, bottomMiddle.Y)
+            Button5.Location = topMiddle
+            Button6.Location = middleLeft
+            Button7.Location = middleRight
+            Button8.Location = bottomMiddle
 
             If selection.Width > 0 And selection.Height > 0 Then
                 Using pen As New Pen(Color.FromArgb(255, 51, 153, 255), 1), brush As New SolidBrush(Color.FromArgb(100, 51, 153, 255))
@@ -122,8 +122,7 @@ Public Class screenshot
     Private Function RectangleFromPoints(ByVal p1 As Point, ByVal p2 As Point) As Rectangle
         ' Taking the smaller coordinate and the absolute difference lets the drag go in any
         ' direction: (50,80) and (10,20) give X=10, Y=20, Width=40, Height=60.
-        Dim r As New Rectangle(If(p1.X <= p2.X, p1.X, p2.X), If(p1.Y <= p2.Y, p1.Y, p2.Y), Math.Abs(p1.X - p2.X), Math.Abs(p1.Y - p2.Y))
-        Return r
+        Return New Rectangle(If(p1.X <= p2.X, p1.X, p2.X), If(p1.Y <= p2.Y, p1.Y, p2.Y), Math.Abs(p1.X - p2.X), Math.Abs(p1.Y - p2.Y))
     End Function
 
     ''' <summary>
@@ -203,7 +202,7 @@ Public Class screenshot
             ' Abs keeps the width positive when the cursor crosses Left, but the rectangle still
             ' extends rightward from Left.
             Dim lPos As Point = Me.PointToClient(Cursor.Position)
-            selection.Width = Math.Abs((selection.Left - lPos.X))
+            selection.Width = Math.Abs(selection.Left - lPos.X)
             Invalidate()
 
         End If
@@ -244,8 +243,8 @@ Public Class screenshot
         If mouseHeld Then
 
             Dim lPos As Point = Me.PointToClient(Cursor.Position)
-            selection.Width = Math.Abs((lPos.X - selection.Left))
-            selection.Height = Math.Abs((lPos.Y - selection.Top))
+            selection.Width = Math.Abs(lPos.X - selection.Left)
+            selection.Height = Math.Abs(lPos.Y - selection.Top)
             Invalidate()
 
         End If
